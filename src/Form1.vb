@@ -22,7 +22,7 @@ Partial Public Class Form1
 
     ' Constructor of Form1
     Public Sub New()
-
+        InitializeComponent()
 
         ' Window title
         Me.Text = "11 meters DX Divisions Tool - version 1.0"
