@@ -134,6 +134,7 @@ Partial Public Class Form1
         dataGridView1.Width = 950
         dataGridView1.Height = 400
         dataGridView1.ReadOnly = True ' Set ReadOnly to True
+        dataGridView1.AllowUserToAddRows = False
         Me.Controls.Add(dataGridView1)
 
         ' Add a LinkLabel for copyright
@@ -838,18 +839,16 @@ Partial Public Class Form1
             Console.WriteLine($"Error when saving value : {ex.Message}")
         End Try
         If savedSuccessfully Then
-            For Each row As DataGridViewRow In dataGridView1.Rows
-                ' Rows whose Lat or Long cell holds no value are skipped rather than passed to
-                ' Double.Parse.
-                If row.Cells("Lat").Value IsNot Nothing AndAlso row.Cells("Long").Value IsNot Nothing Then
-                    Dim countryLat As String = row.Cells("Lat").Value.ToString()
-                    Dim countryLong As String = row.Cells("Long").Value.ToString()
+            For Each row As DataRow In dataTable.Rows
+                ' Every row of the table is refilled, whatever the filter shows. Rows whose Lat
+                ' or Long holds no value are skipped rather than passed to Double.Parse.
+                If Not row.IsNull("Lat") AndAlso Not row.IsNull("Long") Then
+                    Dim countryLat As String = row("Lat").ToString()
+                    Dim countryLong As String = row("Long").ToString()
                     ' Uses the same comma-to-dot replacement as SauvegarderValeurs, so the
-                    ' headings come from the text that was just validated. ReadOnly only blocks
-                    ' edits by the user; assigning Value from code writes through to the bound
-                    ' DataTable row.
-                    row.Cells("SP").Value = CalculerAzimut(countryLat, countryLong, mylat.Text.Replace(",", "."), mylong.Text.Replace(",", "."), False)
-                    row.Cells("LP").Value = CalculerAzimut(mylat.Text.Replace(",", "."), mylong.Text.Replace(",", "."), countryLat, countryLong, True)
+                    ' headings come from the text that was just validated.
+                    row("SP") = CalculerAzimut(countryLat, countryLong, mylat.Text.Replace(",", "."), mylong.Text.Replace(",", "."), False)
+                    row("LP") = CalculerAzimut(mylat.Text.Replace(",", "."), mylong.Text.Replace(",", "."), countryLat, countryLong, True)
                 End If
             Next
             AfficherMessage("Values saved successfully.", MessageBoxIcon.Information)

@@ -84,13 +84,17 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub SaveWritesInvariantPositionAndRefillsHeadings()
+        WriteConfig("45", "0")
         Using form As New Form1()
+            CType(Field(form, "textBoxSearch"), TextBox).Text = "ital"
             Save(form, "48,5", "2.25")
             Dim saved As XElement = XElement.Load("config.xml")
             Assert.Equal({"48.5", "2.25"}, {saved.Element("Latitude").Value, saved.Element("Longitude").Value})
-            Assert.All(Table(form).Rows.Cast(Of DataRow)(), Sub(row) Assert.NotEqual("", row("SP")))
             Dim italy As DataRow = Table(form).Rows(0)
             Assert.Equal({"124°ESE", "304°WNW"}, {italy("SP"), italy("LP")})
+            ' France is hidden by the filter and still gets the heading from the new position.
+            Dim france As DataRow = Table(form).Select("Name = 'France'").Single()
+            Assert.Equal({"184°S", "4°N"}, {france("SP"), france("LP")})
         End Using
     End Sub
 
@@ -108,6 +112,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub FilterKeepsRowsWithTermInAnyColumn()
         Using form As New Form1()
+            form.Show()
             Dim search As TextBox = CType(Field(form, "textBoxSearch"), TextBox)
             Dim view As DataView = Table(form).DefaultView
             search.Text = "ITALY"
@@ -120,6 +125,8 @@ Public Class Form1Tests
             Assert.Equal(350, view.Count)
             search.Text = "it's"
             Assert.Equal(0, view.Count)
+            search.Text = "ger"
+            Assert.Equal({"Germany", "East Germany", "Nigeria", "Algeria", "Niger Republic"}, Grid(form).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("Name").Value))
         End Using
     End Sub
 
