@@ -1013,8 +1013,9 @@ Partial Public Class Form1
             Dim filtre As String = ""
             ' Check if the search term is not the default text
             If Not String.IsNullOrWhiteSpace(termeRecherche) AndAlso termeRecherche <> "Type your search ..." Then
-                ' Escape single quotes so the term stays inside the string literal
-                Dim termeEchappe As String = termeRecherche.Replace("'", "''")
+                ' Escape single quotes so the term stays inside the string literal, and bracket the
+                ' LIKE wildcards * and % and the opening bracket so they are matched as typed
+                Dim termeEchappe As String = termeRecherche.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
                 ' Add each column to the filter using the LIKE operator, handling different data types
                 For Each column As DataColumn In dataTable.Columns
                     If filtre <> "" Then

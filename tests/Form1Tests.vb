@@ -125,6 +125,8 @@ Public Class Form1Tests
             Assert.Equal(350, view.Count)
             search.Text = "it's"
             Assert.Equal(0, view.Count)
+            search.Text = "it*a%l[y"
+            Assert.Equal(0, view.Count)
             search.Text = "ger"
             Assert.Equal({"Germany", "East Germany", "Nigeria", "Algeria", "Niger Republic"}, Grid(form).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("Name").Value))
         End Using
