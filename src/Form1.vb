@@ -823,9 +823,7 @@ Partial Public Class Form1
         ' turns that back into N. CInt rounds exact halves to even, so 11.25 (0.5) gives N and
         ' 33.75 (1.5) gives NE.
         Dim index As Integer = CInt(azimut / 22.5) Mod 16
-        Dim direction As String = directions(index)
-        ' Create text for the direction
-        Return $"{direction}"
+        Return directions(index)
     End Function
 
 
