@@ -574,7 +574,7 @@ Partial Public Class Form1
                 ' SP passes the division first and the user second. CalculerAzimutEntreCoordonnees
                 ' measures from its second pair, so this gives the heading from the user toward
                 ' the division.
-                Dim azimutDegreesSP As String = CalculerAzimut(ligne(2).ToString(), ligne(3).ToString(), mylat.Text, mylong.Text, False)
+                Dim azimutDegreesSP As String = CalculerAzimut(ligne(2), ligne(3), mylat.Text, mylong.Text, False)
                 ligne.Add(azimutDegreesSP)
             Else
                 ligne.Add("")
@@ -582,12 +582,12 @@ Partial Public Class Form1
             If Not String.IsNullOrWhiteSpace(mylat.Text) AndAlso Not String.IsNullOrWhiteSpace(mylong.Text) Then
                 ' LP passes the user first and the division second, which is the order
                 ' CalculerAzimutEntreCoordonneesinverse expects for its origin.
-                Dim azimutDegreesLP As String = CalculerAzimut(mylat.Text, mylong.Text, ligne(2).ToString(), ligne(3).ToString(), True)
+                Dim azimutDegreesLP As String = CalculerAzimut(mylat.Text, mylong.Text, ligne(2), ligne(3), True)
                 ligne.Add(azimutDegreesLP)
             Else
                 ligne.Add("")
             End If
-            Dim valeurTexte As String = ligne(0).ToString()
+            Dim valeurTexte As String = ligne(0)
             Dim valeurEntiere As Integer
             If Integer.TryParse(valeurTexte, valeurEntiere) Then
                 ' Stores an Integer because the N° column is typed Integer. A row whose number
