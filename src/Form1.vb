@@ -1,8 +1,6 @@
 Imports System.Globalization
 Imports System.IO
 Imports System.Xml.Serialization
-' Namespace: name the application
-' Partial class
 Partial Public Class Form1
     ' Class variables
     Private dataTable As DataTable
@@ -927,7 +925,6 @@ Partial Public Class Form1
                             ' start-up Double.Parse calls in CalculerAzimut accept it.
                             mylat.Text = config.Latitude
                             mylong.Text = config.Longitude
-                        Else
                         End If
                     Else
                         Console.WriteLine("ConfigData is null")
