@@ -588,7 +588,8 @@ Partial Public Class Form1
             Dim valeurTexte As String = ligne(0)
             Dim valeurEntiere As Integer
             If Integer.TryParse(valeurTexte, valeurEntiere) Then
-                ' Stores an Integer because the N° column is typed Integer. A row whose number
+                ' ligne holds strings, so the parsed number is written back as text, and the
+                ' Integer-typed N° column converts it when the row is added. A row whose number
                 ' does not parse is left out of the table.
                 ligne(0) = valeurEntiere
                 dataTable.Rows.Add(ligne.ToArray())
